@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class labresult_samplereceiptreject_aspx
         Inherits Global.LabResult_SampleReceiptReject
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object

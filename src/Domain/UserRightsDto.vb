@@ -1,0 +1,5 @@
+Namespace Cylaza.Sysatro.CAS.Domain
+    Public Class UserRightsDto
+        Public Property Process As Boolean
+    End Class
+End Namespace
