@@ -9,7 +9,7 @@ mkdir -p "$RUN"
 
 # PostgreSQL: the machine's cluster, a user and a database loaded from db/schema.sql.
 read -r ver cluster _ < <(pg_lsclusters -h | head -1)
-pg_ctlcluster "$ver" "$cluster" start 2>/dev/null || true
+pg_ctlcluster "$ver" "$cluster" start >/dev/null 2>&1 || true
 until pg_isready -q -h 127.0.0.1; do sleep 0.5; done
 su postgres -c "psql -q -v ON_ERROR_STOP=1" <<SQL
 SELECT 'CREATE ROLE $DB_NAME LOGIN PASSWORD ''$DB_NAME''' WHERE NOT EXISTS (SELECT FROM pg_roles WHERE rolname = '$DB_NAME')\gexec
