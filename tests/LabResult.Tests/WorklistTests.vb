@@ -28,11 +28,11 @@ Public Class WorklistTests
 
     <Fact>
     Public Sub WrongPasswordIsRefusedWithValidateUsersMessage()
-        Dim site As New Site
-        Dim response = site.SignIn("LABUSER", "wrong")
+        Dim browser As New Site
+        Dim response = browser.SignIn("LABUSER", "wrong")
         Assert.Equal(HttpStatusCode.OK, response.StatusCode)
         Assert.Contains("Invalid user name or password", response.Content.ReadAsStringAsync().Result)
-        Assert.Equal(HttpStatusCode.Found, site.Get(Site.PagePath).StatusCode)
+        Assert.Equal(HttpStatusCode.Found, browser.Get(Site.PagePath).StatusCode)
     End Sub
 
     <Fact>
