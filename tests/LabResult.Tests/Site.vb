@@ -54,8 +54,8 @@ Public Class Site
             Next
         End If
         Dim response = _client.PostAsync(PagePath, New FormUrlEncodedContent(fields)).Result
-        Assert.Equal(HttpStatusCode.OK, response.StatusCode)
         Html = response.Content.ReadAsStringAsync().Result
+        Assert.True(response.StatusCode = HttpStatusCode.OK, Regex.Replace(Html, "<[^>]*>", ""))
         Return Html
     End Function
 
@@ -78,15 +78,19 @@ Public Class Site
             fields(a("name")) = If(a.ContainsKey("value"), a("value"), If(type = "checkbox", "on", ""))
         Next
         For Each sel As Match In Regex.Matches(html, "<select\b([^>]*)>(.*?)</select>", RegexOptions.Singleline)
-            Dim options = Regex.Matches(sel.Groups(2).Value, "<option\b[^>]*>")
-            Dim chosen = options.Cast(Of Match).FirstOrDefault(Function(o) o.Value.Contains("selected"))
-            If chosen Is Nothing AndAlso options.Count > 0 Then chosen = options(0)
-            If chosen IsNot Nothing Then fields(Attributes(sel.Groups(1).Value)("name")) = Attributes(chosen.Value)("value")
+            If sel.Value.Contains("<option") Then fields(Attributes(sel.Groups(1).Value)("name")) = Selected(sel.Value)
         Next
         For Each area As Match In Regex.Matches(html, "<textarea\b([^>]*)>(.*?)</textarea>", RegexOptions.Singleline)
             fields(Attributes(area.Groups(1).Value)("name")) = HttpUtility.HtmlDecode(area.Groups(2).Value)
         Next
         Return fields
+    End Function
+
+    ''' <summary>The value of a select's selected option, else of its first.</summary>
+    Public Shared Function Selected(selectTag As String) As String
+        Dim options = Regex.Matches(selectTag, "<option\b[^>]*>").Cast(Of Match)
+        Dim chosen = If(options.FirstOrDefault(Function(o) o.Value.Contains("selected")), options.FirstOrDefault())
+        Return If(chosen Is Nothing, "", Attributes(chosen.Value)("value"))
     End Function
 
     Public Shared Function Attributes(tag As String) As Dictionary(Of String, String)
@@ -102,11 +106,11 @@ Public Class Site
         Dim list As New List(Of Dictionary(Of String, String))
         For Each row As Match In Regex.Matches(Html, "<tr>((?:(?!</tr>).)*?name=""" & repeater & "\$ctl\d+\$.*?)</tr>", RegexOptions.Singleline)
             Dim fields As New Dictionary(Of String, String)
-            For Each tag As Match In Regex.Matches(row.Groups(1).Value, "<(?:input|select)\b[^>]*>")
-                Dim a = Attributes(tag.Value)
+            For Each tag As Match In Regex.Matches(row.Groups(1).Value, "<input\b[^>]*>|<select\b.*?</select>", RegexOptions.Singleline)
+                Dim a = Attributes(Regex.Match(tag.Value, "<[^>]*>").Value)
                 If a.ContainsKey("name") Then
                     Dim key = a("name").Substring(a("name").LastIndexOf("$") + 1)
-                    fields(key) = If(a.ContainsKey("value"), a("value"), "")
+                    fields(key) = If(tag.Value.StartsWith("<select"), Selected(tag.Value), If(a.ContainsKey("value"), a("value"), ""))
                     fields(key & ".name") = a("name")
                     If a.ContainsKey("data-lastno") Then fields("data-lastno") = a("data-lastno")
                     If a.ContainsKey("disabled") Then fields(key & ".disabled") = "Y"
