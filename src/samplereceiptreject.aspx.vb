@@ -1147,7 +1147,7 @@ Partial Class LabResult_SampleReceiptReject
                                 Dim doctorname As String = ""
                                 Dim servino As String = ""
 
-                                Dim dtDoctor As DataTable = (New LabResultBLL).GetDocNameForBill(dtbyBmc.Rows(0)("BMC_SLNO"))
+                                Dim dtDoctor As DataTable = (New LabResultBLL).GetDocNameForBill(dtbyBmc.Rows(i)("BMC_SLNO"))
                                 If Not IsNothing(dtDoctor) Then
                                     If dtDoctor.Rows.Count > 0 Then
                                         doctorname = dtDoctor.Rows(0)("DOC_NAME")

@@ -84,14 +84,14 @@ Namespace Cylaza.Sysatro.CAS.Core
                 " FROM samplecollection s JOIN bill b ON b.bmc_slno = s.bmc_slno JOIN patient p ON p.pt_no = b.pt_no" &
                 " JOIN procedure mp ON mp.pd_code = s.pd_code JOIN procedure sp ON sp.pd_code = s.smc_tscpdcode JOIN procgroup g ON g.pg_code = sp.pg_code" &
                 " LEFT JOIN sampletype st ON st.sm_code = sp.sm_code" &
-                " WHERE s.bmc_slno = ANY(@p0) AND s.smc_slno IS NOT NULL ORDER BY s.bmc_slno, s.smc_slno, s.bmc_cnt", bills)
+                " WHERE s.bmc_slno = ANY(@p0) AND s.smc_slno IS NOT NULL ORDER BY s.bmc_slno, s.smc_slno, s.bmc_cnt", CObj(bills))
         End Function
 
         ''' <summary>Label printer stand-in: writes the labels, each NoCopy times, to a text file under the site's
         ''' Barcode folder and answers the path the browser opens.</summary>
         Public Function SaveBarCodeData(ByVal Labels As List(Of SampleCollectionPrintDto)) As String
             If Labels.Count = 0 Then Return ""
-            Dim name = "Label" & Date.Now.ToString("yyyyMMddHHmmssfff") & ".txt"
+            Dim name = "Label" & Guid.NewGuid().ToString("N") & ".txt"
             Dim folder = HostingEnvironment.MapPath("~/Barcode")
             Directory.CreateDirectory(folder)
             Using w As New StreamWriter(Path.Combine(folder, name))
@@ -100,7 +100,7 @@ Namespace Cylaza.Sysatro.CAS.Core
                         w.WriteLine("{0} {1}  {2} {3}", l.Ptno, l.Ptname, l.Age, l.Gender)
                         w.WriteLine("Bill# {0} {1} {2}  Service# {3}", l.Bilno, l.BillType, l.PType, l.ServiceNo)
                         w.WriteLine("*{0}*  {1}  {2}", l.SampleNo, l.SampleChar, l.SampleType)
-                        w.WriteLine("{0:dd/MM/yyyy hh:mm tt}  Dr. {1}", l.SampleDate, l.DocName)
+                        w.WriteLine("{0:dd/MM/yyyy hh:mm tt}  {1}", l.SampleDate, l.DocName)
                         w.WriteLine()
                     Next
                 Next

@@ -17,7 +17,7 @@ Public Class Site
     Public Html As String
 
     Public Sub New()
-        _client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(Url)}
+        _client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(Url), .Timeout = TimeSpan.FromSeconds(10)}
     End Sub
 
     Public Shared Function SignedIn(Optional user As String = "LABUSER", Optional password As String = "lab123") As Site
@@ -122,6 +122,33 @@ Public Class Site
         Return list
     End Function
 
+    ''' <summary>Runs a test with an appSettings value of the site's web.config changed: the site restarts with it, and again after.</summary>
+    Public Shared Sub WithSetting(key As String, value As String, test As Action)
+        Dim path = Environment.GetEnvironmentVariable("WEB_CONFIG")
+        Dim original = IO.File.ReadAllText(path)
+        Rewrite(path, Regex.Replace(original, "(key=""" & key & """ value="")[^""]*", "${1}" & value))
+        Try
+            test()
+        Finally
+            Rewrite(path, original)
+        End Try
+    End Sub
+
+    ''' <summary>Writes the web.config and waits until a session of the application before is gone.</summary>
+    Private Shared Sub Rewrite(path As String, text As String)
+        Dim before = SignedIn()
+        IO.File.WriteAllText(path, text)
+        For i = 1 To 150
+            Try
+                If before.Get(PagePath).StatusCode = HttpStatusCode.Found Then Return
+            Catch ex As AggregateException
+                ' a request that reached the application being unloaded gets no answer
+            End Try
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.Fail("The site did not restart with the new web.config")
+    End Sub
+
     Public Function RowsOf(sampleNo As String) As List(Of Dictionary(Of String, String))
         Return Rows().Where(Function(r) r("hidSmcSlno") = sampleNo).ToList()
     End Function
@@ -172,6 +199,11 @@ Public Module Data
     End Function
 
     Public Function Json(ParamArray rows() As Dictionary(Of String, String)) As String
-        Return "{""Data"":[" & String.Join(",", rows.Select(Function(r) "{" & String.Join(",", r.Select(Function(f) """" & f.Key & """:""" & f.Value & """")) & "}")) & "]}"
+        Return Body("Data", rows)
+    End Function
+
+    ''' <summary>A page method's body: the rows as the list parameter named.</summary>
+    Public Function Body(parameter As String, ParamArray rows() As Dictionary(Of String, String)) As String
+        Return "{""" & parameter & """:[" & String.Join(",", rows.Select(Function(r) "{" & String.Join(",", r.Select(Function(f) """" & f.Key & """:""" & f.Value & """")) & "}")) & "]}"
     End Function
 End Module
