@@ -3,7 +3,7 @@
 set -euo pipefail
 . "$(dirname "$0")/settings.sh"
 need=()
-command -v mono >/dev/null && command -v msbuild >/dev/null || need+=(mono-devel)
+command -v mono >/dev/null && command -v mcs >/dev/null || need+=(mono-devel)
 command -v fastcgi-mono-server4 >/dev/null || need+=(mono-fastcgi-server4)
 command -v nginx >/dev/null || [ -x /usr/sbin/nginx ] || need+=(nginx-light)
 command -v pg_lsclusters >/dev/null && [ -n "$(ls /usr/lib/postgresql/*/bin/postgres 2>/dev/null)" ] || need+=(postgresql)
