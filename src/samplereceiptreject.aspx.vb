@@ -406,9 +406,9 @@ Partial Class LabResult_SampleReceiptReject
                             dr("WGCode") = temp
                             workNoList.Rows.Add(dr)
                         ElseIf WGcode.Equals(strSampleNo) = False Then
-                            lastno = lastno
+                            workNoList.Select("[WGCode]='" + temp.Replace("'", "''") + "'")(0)("LastNo") = lastno
                         Else
-                            lastno = worknolast + 1
+                            lastno = lastno - 1
                         End If
 
                         worknoStr = workalias & lastno

@@ -40,6 +40,19 @@ Public Class AcceptTests
     End Sub
 
     <Fact>
+    Public Sub EachSampleTakesTheNextWorkNumberAndItsTestsShareIt()
+        Dim bill = NewBill("WORK NUMBERS")
+        Dim first = AddSample(bill, 1, "LFT", "SGOT")
+        AddSample(bill, 1, "LFT", "SGPT", first)
+        Dim second = AddSample(bill, 2, "GLU", "GLU"), third = AddSample(bill, 3, "LFT", "SGOT")
+        Dim lastNo As Integer = Sql("SELECT wgn_lastno FROM workgroup WHERE wg_code = 'WBIO'")
+        Dim browser = Site.SignedIn()
+        browser.PostBack("btGenerate", browser.Tick(first, second, third))
+        Assert.Equal({lastNo + 1, lastNo + 1, lastNo + 2, lastNo + 3}.Select(Function(n) "B" & n),
+                     {first, second, third}.SelectMany(Function(s) browser.RowsOf(s)).Select(Function(r) r("txtworkno")))
+    End Sub
+
+    <Fact>
     Public Sub WrongPasswordOrMissingRightAcceptsNothing()
         Dim sample = AddSample(NewBill("ACCEPT REFUSED"), 1, "CBC", "HB")
         Dim browser = Site.SignedIn()
