@@ -1095,7 +1095,7 @@ Partial Class LabResult_SampleReceiptReject
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
 
-            Return strbcpath = ""
+            Return ""
         End Try
     End Function
     <Services.WebMethod()> _
@@ -1245,7 +1245,7 @@ Partial Class LabResult_SampleReceiptReject
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
 
-            Return strbcpath = ""
+            Return ""
         End Try
     End Function
     Protected Sub btnDosClick_ServerClick(sender As Object, e As EventArgs) Handles btnDosClick.ServerClick

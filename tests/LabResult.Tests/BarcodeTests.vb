@@ -58,6 +58,12 @@ Public Class BarcodeTests
     End Sub
 
     <Fact>
+    Public Sub GroupPrintWithoutSamplesAnswersEmpty()
+        Dim data As New Dictionary(Of String, String) From {{"bmcslno", "'" & NewBill("NO SAMPLE") & "'"}, {"smcslno", ""}}
+        Assert.Equal("", Site.SignedIn().Method("BarCodePrintGroup", Body("SubData", data)))
+    End Sub
+
+    <Fact>
     Public Sub SampleBasedLabelsCarryTheMainTestsAlias()
         Dim sample = AddSample(NewBill("LABEL ALIAS"), 1, "CBC", "HB")
         Site.WithSetting("LabResultBarcodeBasedonSample", "1",
