@@ -143,7 +143,7 @@ Partial Class LabResult_SampleReceiptReject
 
             For Each dr In DestDt.Select("", "PGC_DESC")
                 If hdnNSCode.Value <> "" Then
-                    If hdnNSCode.Value.Contains(dr("PG_CODE").ToString()) Then
+                    If ("," & hdnNSCode.Value.Replace("'", "") & ",").Contains("," & dr("PG_CODE").ToString() & ",") Then
                         ActiveDiv = " class='Active' "
                         ChkVal = " checked='checked' "
                         PgCode = PgCode + "'" & dr("PG_CODE") & "',"
@@ -352,7 +352,7 @@ Partial Class LabResult_SampleReceiptReject
 
                         Else
 
-                            CType(RptSampleData.Items(cnt).FindControl("ChkItems"), HtmlInputCheckBox).Disabled = False
+                            CType(RptSampleData.Items(cnt).FindControl("ChkItems"), HtmlInputCheckBox).Disabled = WorkListRequired = "Y" AndAlso CType(RptSampleData.Items(cnt).FindControl("spnError"), HtmlGenericControl).Visible
                         End If
                     Next
                 Else
@@ -423,6 +423,7 @@ Partial Class LabResult_SampleReceiptReject
             Dim _genFun As New GenFunction
 
             _genFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','Error on generate work number');", True)
         End Try
     End Sub
     <Services.WebMethod()> _
@@ -1053,6 +1054,7 @@ Partial Class LabResult_SampleReceiptReject
                         End If
 
                         For Each drdSample As DataRow In dtbyBmcDist.Rows
+                            BillItems = New SampleCollectionPrintDto
 
                             mainalias = ""
                             Dim dr() As DataRow = dtbill.Select("[SM_CODE]='" & drdSample.Item("SM_CODE") & "'")
@@ -1318,7 +1320,7 @@ Partial Class LabResult_SampleReceiptReject
                 hdnbslno.Value = billno.TrimEnd(postvalues)
                 _genFun.RunScript(Me, "PrintPreviewDosMode();", True)
             Else
-                _genFun.RunScript(Me, "Error", True)
+                _genFun.RunScript(Me, "ShowError('Error','Error on DOS print');", True)
             End If
         End If
 
@@ -1390,7 +1392,7 @@ Partial Class LabResult_SampleReceiptReject
             Dim alwd As String = "BW,PW,SW,SR"
             If Not IsNothing(Request("SearchSelection")) Then
                 If alwd.Contains(Request("SearchSelection")) Then
-                    item = cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim)
+                    item = If(cmbWiseSelection.Items.FindByValue(Request("SearchSelection").Trim), cmbWiseSelection.Items.FindByValue("BW"))
                 Else
                     item = cmbWiseSelection.Items.FindByValue("BW")
                 End If

@@ -53,6 +53,14 @@ Public Class AcceptTests
     End Sub
 
     <Fact>
+    Public Sub PendingSampleWithoutWorkGroupCannotBeTicked()
+        Dim code = "X" & Unique()
+        Sql("INSERT INTO procedure VALUES (@p0, 'No Bench Test', @p0, 'BIO', 'SR', NULL)", code)
+        Dim sample = AddSample(NewBill("NO BENCH"), 1, code, code)
+        Assert.Equal("Y", Site.SignedIn().RowsOf(sample)(0)("ChkItems.disabled"))
+    End Sub
+
+    <Fact>
     Public Sub WrongPasswordOrMissingRightAcceptsNothing()
         Dim sample = AddSample(NewBill("ACCEPT REFUSED"), 1, "CBC", "HB")
         Dim browser = Site.SignedIn()

@@ -65,7 +65,9 @@ Public Class BarcodeTests
 
     <Fact>
     Public Sub SampleBasedLabelsCarryTheMainTestsAlias()
-        Dim sample = AddSample(NewBill("LABEL ALIAS"), 1, "CBC", "HB")
+        Dim bill = NewBill("LABEL ALIAS")
+        Dim sample = AddSample(bill, 1, "CBC", "HB")
+        AddSample(bill, 2, "GLU", "GLU")
         Site.WithSetting("LabResultBarcodeBasedonSample", "1",
             Sub()
                 Dim browser = Site.SignedIn()
@@ -73,6 +75,7 @@ Public Class BarcodeTests
                 Dim rows = PrintRows(browser, New Dictionary(Of String, String) From {{sample, "1"}})
                 Dim text = Labels(browser, browser.Method("BarCodePrint", Body("SubData", rows)))
                 Assert.Equal(1, Count(text, "*" & sample & "*  CBC  Whole Blood"))
+                Assert.Equal(1, Count(text, "*" & sample & "*  GLU  Whole Blood"))
             End Sub)
     End Sub
 End Class
