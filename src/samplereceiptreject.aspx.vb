@@ -742,8 +742,6 @@ Partial Class LabResult_SampleReceiptReject
     Private Sub LoadRights()
         Dim bllMenu As New MenuBLL
         Dim dtRights As New DataTable
-        Dim sb As New System.Text.StringBuilder
-        Dim ActiveDiv As String = ""
 
         dtRights = bllMenu.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
         ViewState("Rights") = dtRights
@@ -763,15 +761,11 @@ Partial Class LabResult_SampleReceiptReject
     End Sub
 
     Protected Sub btnDummyClick_ServerClick(sender As Object, e As EventArgs) Handles btnDummyClick.ServerClick
-        Dim bmc_slno() As String
         Dim billno As String = ""
         Dim billSlno() As String
         Dim billSlnoVal As String = ""
         Dim pdcodesub As String = ""
         Dim smcslnohid As String = ""
-        Dim sampletype() As String
-        Dim sampletypeVal As String = ""
-        Dim billSlnoOccurance() As String
         Dim samlesar() As String
         Dim samlesarVal As String = ""
         Dim Samletypear() As String
@@ -1252,23 +1246,11 @@ Partial Class LabResult_SampleReceiptReject
     End Function
     Protected Sub btnDosClick_ServerClick(sender As Object, e As EventArgs) Handles btnDosClick.ServerClick
         Dim billno As String = ""
-        Dim billnovals() As String
         Dim billnovalssub As String = ""
-        Dim billnovalssubval As String = ""
-        Dim SampleVal As String = ""
-        Dim billno_tmp As String = ""
-        Dim PDMAIN As String = ""
-        Dim PDSUB As String = ""
-        Dim arr() As String
-        Dim TempBmc As String = ""
-        Dim arrSample() As String
         Dim Lstdtlarr As New List(Of String)
         Dim ArrList As New List(Of String)
-        Dim Samplestr As String = ""
         Dim SampleList As New List(Of DOSPrintDetlDto)
-        Dim Mesg As String = ""
         Dim Absbillno As String
-        Dim i, m As Integer
         Dim postvalues() As Char = {","c}
         Lstdtlarr.Clear()
         If hdndosdetail.Value = "N" Then
@@ -1286,10 +1268,8 @@ Partial Class LabResult_SampleReceiptReject
                 billno = billno & "'" & val & "',"
 
             Next
-            i = 0
 
             billno = billno.TrimEnd(postvalues)
-            SampleVal = SampleVal.TrimEnd(postvalues)
 
             hdnbslno.Value = billno.TrimEnd(postvalues)
             hdnpdcodesub.Value = billnovalssub.TrimEnd(postvalues)
@@ -1331,7 +1311,6 @@ Partial Class LabResult_SampleReceiptReject
         Dim cri As New Criteria
         singleHos = _hosp.Retrieve(cri)(0)
         If Not singleHos.CentralHospital Then
-            Dim HospCode = Session("HoCode")
 
             ddlClinic.Enabled = False
             Dim dt As DataTable
