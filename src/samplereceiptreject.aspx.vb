@@ -673,26 +673,26 @@ Partial Class LabResult_SampleReceiptReject
         Dim _BLLSampleCollection As New SampleCollectionBLL
         For Each obj In Data
             Dim ii As New SampleCollectionDto
-            ii.BillSlno = obj("BillSlno").Trim.ToString()
-            ii.MainPdCode = obj("MainPdCode").Trim.ToString()
-            ii.SubPdCode = obj("SubPdCode").Trim.ToString()
+            ii.BillSlno = obj("BillSlno").Trim
+            ii.MainPdCode = obj("MainPdCode").Trim
+            ii.SubPdCode = obj("SubPdCode").Trim
             ii.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
             ii.MultiHospitalCode = HttpContext.Current.Session("HoCode").ToString().Trim
-            ii.BillCnt = obj("BillCnt").Trim.ToString()
-            ii.SampleNo = obj("SampleNo").Trim.ToString
+            ii.BillCnt = obj("BillCnt").Trim
+            ii.SampleNo = obj("SampleNo").Trim
             ii.UserName = System.Environment.UserName
             ii.UserDomainName = System.Environment.UserDomainName
             ii.MachineName = _genFun.GetClientIPAddress()
-            If obj("Remarks").Trim.ToString = "--Select--" Then
+            If obj("Remarks").Trim = "--Select--" Then
                 ii.Remarks = ""
             Else
-                ii.Remarks = obj("Remarks").Trim.ToString().Replace("'", "''")
+                ii.Remarks = obj("Remarks").Trim.Replace("'", "''")
             End If
 
-            ii.PatientName = obj("PatientName").Trim.ToString()
-            ii.PatientID = obj("PatientID").Trim.ToString()
-            _genFun.ConvertToDate(obj("Sampledate").Trim.ToString(), ii.Sampledate, "dd/MM/yyyy hh:mm:ss tt")
-            ii.SampleName = obj("SampleName").Trim.ToString()
+            ii.PatientName = obj("PatientName").Trim
+            ii.PatientID = obj("PatientID").Trim
+            _genFun.ConvertToDate(obj("Sampledate").Trim, ii.Sampledate, "dd/MM/yyyy hh:mm:ss tt")
+            ii.SampleName = obj("SampleName").Trim
             ii.AppName = "Lab Result " + AssemblyInfo.GetVersionNumber + " SRR"
             IList.Add(ii)
         Next
@@ -942,8 +942,8 @@ Partial Class LabResult_SampleReceiptReject
                         BillItems.Gender = Gender
                         BillItems.NoCopy = CType(obs("PrintQty").ToString().Trim, Integer)
                         BillItems.Ptno = If(IsDBNull(dtbyBmc.Rows(0)("PT_NO").ToString()), "", dtbyBmc.Rows(0)("PT_NO").ToString())
-                        BillItems.Ptname = CType(dtbyBmc.Rows(0)("Prefix").ToString(), String) + "." + dtbyBmc.Rows(0)("PTC_NAME").ToString()
-                        BillItems.SampleNo = obs("SampleNo").ToString().Trim().ToString()
+                        BillItems.Ptname = dtbyBmc.Rows(0)("Prefix").ToString() + "." + dtbyBmc.Rows(0)("PTC_NAME").ToString()
+                        BillItems.SampleNo = obs("SampleNo").ToString().Trim()
                         BillItems.Bilno = dtbyBmc.Rows(0)("BM_NO").ToString()
                         BillItems.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
                         BillItems.PType = BillSubType
@@ -1063,7 +1063,7 @@ Partial Class LabResult_SampleReceiptReject
                             BillItems.Gender = Gender
                             BillItems.NoCopy = CType(obs("PrintQty").ToString().Trim, Integer)
                             BillItems.Ptno = If(IsDBNull(dtbyBmc.Rows(0)("PT_NO").ToString()), "", dtbyBmc.Rows(0)("PT_NO").ToString())
-                            BillItems.Ptname = CType(dtbyBmc.Rows(0)("Prefix").ToString(), String) + "." + dtbyBmc.Rows(0)("PTC_NAME").ToString()
+                            BillItems.Ptname = dtbyBmc.Rows(0)("Prefix").ToString() + "." + dtbyBmc.Rows(0)("PTC_NAME").ToString()
                             BillItems.SampleNo = obs("SampleNo").ToString().Trim()
                             BillItems.Bilno = dtbyBmc.Rows(0)("BM_NO").ToString()
                             BillItems.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
@@ -1211,7 +1211,7 @@ Partial Class LabResult_SampleReceiptReject
                                 BillItems.Gender = Gender
                                 BillItems.NoCopy = 1
                                 BillItems.Ptno = If(IsDBNull(dtbyBmc.Rows(i)("PT_NO").ToString()), "", dtbyBmc.Rows(i)("PT_NO").ToString())
-                                BillItems.Ptname = CType(dtbyBmc.Rows(i)("Prefix").ToString(), String) + "." + dtbyBmc.Rows(i)("PTC_NAME").ToString()
+                                BillItems.Ptname = dtbyBmc.Rows(i)("Prefix").ToString() + "." + dtbyBmc.Rows(i)("PTC_NAME").ToString()
                                 BillItems.SampleNo = dtbyBmc.Rows(i)("SMC_SLNO").ToString().Trim()
                                 BillItems.Bilno = dtbyBmc.Rows(i)("BM_NO").ToString()
                                 BillItems.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
@@ -1361,7 +1361,7 @@ Partial Class LabResult_SampleReceiptReject
             item.Attributes.Add("title", "Sample# [Alt+3]")
             cmbWiseSelection.Items.Add(item)
 
-            If CType(objGen.EnableSrvceNosearch, String) = "Y" Then
+            If objGen.EnableSrvceNosearch = "Y" Then
                 item = New ListItem("Service# Wise", "SR")
                 item.Attributes.Add("data-accesskey", "6")
                 item.Attributes.Add("title", "Service# [Alt+4]")
