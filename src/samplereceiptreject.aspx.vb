@@ -374,39 +374,39 @@ Partial Class LabResult_SampleReceiptReject
             Dim workNoList As DataTable = New DataTable
             workNoList.Columns.Add("LastNo")
             workNoList.Columns.Add("WGCode")
-            Dim workno, WGcode As String
-            workno = ""
-            WGcode = ""
+            Dim listedWorkGroup, previousSampleNo As String
+            listedWorkGroup = ""
+            previousSampleNo = ""
 
             For cnt As Integer = 0 To RptSampleData.Items.Count - 1
                 Dim ChkItem As HtmlInputCheckBox = New HtmlInputCheckBox
                 ChkItem = CType(RptSampleData.Items(cnt).FindControl("ChkItems"), HtmlInputCheckBox)
                 If ChkItem.Checked = True Then
-                    Dim temp As String = CType(RptSampleData.Items(cnt).FindControl("selWorkGroup"), HtmlSelect).Value
+                    Dim workGroupCode As String = CType(RptSampleData.Items(cnt).FindControl("selWorkGroup"), HtmlSelect).Value
                     Dim strSampleNo As String = CType(RptSampleData.Items(cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value.Trim
-                    Dim workCode() As DataRow = dtWork.Select("[WG_CODE]='" + temp.ToString().Replace("'", "''") + "'")
+                    Dim workCode() As DataRow = dtWork.Select("[WG_CODE]='" + workGroupCode.Replace("'", "''") + "'")
 
                     If Not IsNothing(workCode) AndAlso workCode.Count > 0 Then
                         Dim workalias, worknolast As Object
                         workalias = workCode(0)("WGC_STARTCHAR")
                         worknolast = workCode(0)("WGN_LASTNO")
 
-                        If workNoList.Select("[WGCode]='" + temp.Replace("'", "''") + "'").Count > 0 Then
-                            Dim workListCode() As DataRow = workNoList.Select("[WGCode]='" + temp.Replace("'", "''") + "'")
+                        If workNoList.Select("[WGCode]='" + workGroupCode.Replace("'", "''") + "'").Count > 0 Then
+                            Dim workListCode() As DataRow = workNoList.Select("[WGCode]='" + workGroupCode.Replace("'", "''") + "'")
                             If Not IsNothing(workListCode) AndAlso workListCode.Count > 0 Then
                                 lastno = CInt(workListCode(0)("LastNo")) + 1
-                                workno = workListCode(0)("WGCode")
+                                listedWorkGroup = workListCode(0)("WGCode")
                             End If
                         Else
                             lastno = worknolast + 1
                         End If
-                        If workno.ToString.Equals(temp) = False Then
+                        If listedWorkGroup.Equals(workGroupCode) = False Then
                             Dim dr As DataRow = workNoList.NewRow()
                             dr("LastNo") = lastno
-                            dr("WGCode") = temp
+                            dr("WGCode") = workGroupCode
                             workNoList.Rows.Add(dr)
-                        ElseIf WGcode.Equals(strSampleNo) = False Then
-                            workNoList.Select("[WGCode]='" + temp.Replace("'", "''") + "'")(0)("LastNo") = lastno
+                        ElseIf previousSampleNo.Equals(strSampleNo) = False Then
+                            workNoList.Select("[WGCode]='" + workGroupCode.Replace("'", "''") + "'")(0)("LastNo") = lastno
                         Else
                             lastno = lastno - 1
                         End If
@@ -415,7 +415,7 @@ Partial Class LabResult_SampleReceiptReject
 
                         CType(RptSampleData.Items(cnt).FindControl("txtworkno"), HtmlInputText).Value = worknoStr
                         CType(RptSampleData.Items(cnt).FindControl("txtworkno"), HtmlInputText).Attributes.Add("data-lastno", lastno)
-                        WGcode = strSampleNo
+                        previousSampleNo = strSampleNo
                     End If
                 End If
             Next
@@ -667,37 +667,37 @@ Partial Class LabResult_SampleReceiptReject
     End Sub
     <Services.WebMethod()> _
     Public Shared Function DeleteEntry(ByVal Data As List(Of Dictionary(Of String, String))) As String
-        Dim IList As New List(Of SampleCollectionDto)
+        Dim samples As New List(Of SampleCollectionDto)
         Dim _genFun As New GenFunction
 
         Dim _BLLSampleCollection As New SampleCollectionBLL
         For Each obj In Data
-            Dim ii As New SampleCollectionDto
-            ii.BillSlno = obj("BillSlno").Trim
-            ii.MainPdCode = obj("MainPdCode").Trim
-            ii.SubPdCode = obj("SubPdCode").Trim
-            ii.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
-            ii.MultiHospitalCode = HttpContext.Current.Session("HoCode").ToString().Trim
-            ii.BillCnt = obj("BillCnt").Trim
-            ii.SampleNo = obj("SampleNo").Trim
-            ii.UserName = System.Environment.UserName
-            ii.UserDomainName = System.Environment.UserDomainName
-            ii.MachineName = _genFun.GetClientIPAddress()
+            Dim sample As New SampleCollectionDto
+            sample.BillSlno = obj("BillSlno").Trim
+            sample.MainPdCode = obj("MainPdCode").Trim
+            sample.SubPdCode = obj("SubPdCode").Trim
+            sample.UserCode = HttpContext.Current.Session("UserCode").ToString().Trim
+            sample.MultiHospitalCode = HttpContext.Current.Session("HoCode").ToString().Trim
+            sample.BillCnt = obj("BillCnt").Trim
+            sample.SampleNo = obj("SampleNo").Trim
+            sample.UserName = System.Environment.UserName
+            sample.UserDomainName = System.Environment.UserDomainName
+            sample.MachineName = _genFun.GetClientIPAddress()
             If obj("Remarks").Trim = "--Select--" Then
-                ii.Remarks = ""
+                sample.Remarks = ""
             Else
-                ii.Remarks = obj("Remarks").Trim.Replace("'", "''")
+                sample.Remarks = obj("Remarks").Trim.Replace("'", "''")
             End If
 
-            ii.PatientName = obj("PatientName").Trim
-            ii.PatientID = obj("PatientID").Trim
-            _genFun.ConvertToDate(obj("Sampledate").Trim, ii.Sampledate, "dd/MM/yyyy hh:mm:ss tt")
-            ii.SampleName = obj("SampleName").Trim
-            ii.AppName = "Lab Result " + AssemblyInfo.GetVersionNumber + " SRR"
-            IList.Add(ii)
+            sample.PatientName = obj("PatientName").Trim
+            sample.PatientID = obj("PatientID").Trim
+            _genFun.ConvertToDate(obj("Sampledate").Trim, sample.Sampledate, "dd/MM/yyyy hh:mm:ss tt")
+            sample.SampleName = obj("SampleName").Trim
+            sample.AppName = "Lab Result " + AssemblyInfo.GetVersionNumber + " SRR"
+            samples.Add(sample)
         Next
         Dim Mesg As String
-        If _BLLSampleCollection.DeleteSampleNumber(IList) Then
+        If _BLLSampleCollection.DeleteSampleNumber(samples) Then
             Mesg = "Success"
         Else
             Mesg = "Failure"
@@ -764,53 +764,46 @@ Partial Class LabResult_SampleReceiptReject
         Dim billno As String = ""
         Dim billSlno() As String
         Dim billSlnoVal As String = ""
-        Dim pdcodesub As String = ""
-        Dim smcslnohid As String = ""
-        Dim samlesar() As String
-        Dim samlesarVal As String = ""
-        Dim Samletypear() As String
-        Dim SamletypearVal As String = ""
+        Dim sampleNoVal As String = ""
+        Dim rowSampleNo As String = ""
+        Dim sampleNoArr() As String
+        Dim sampleNos As String = ""
+        Dim sampleTypeArr() As String
+        Dim sampleTypes As String = ""
         Dim barcodeRows As String = ""
-        Dim smcslnohidVal As String = ""
-        Dim smcslnoval As String = ""
-        Dim smcslno As String = ""
-        Dim i As Integer
+        Dim previousSampleNo As String = ""
         For Cnt As Integer = 0 To RptSampleData.Items.Count - 1
             If CType(RptSampleData.Items(Cnt).FindControl("chkItems"), HtmlInputCheckBox).Checked = True Then
-                smcslnohid = CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value
-                smcslnoval = CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value
-                If smcslno <> smcslnoval And smcslnohidVal <> smcslnohid Then
+                rowSampleNo = CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value
+                If previousSampleNo <> rowSampleNo Then
                     billSlnoVal = billSlnoVal & "'" & CType(RptSampleData.Items(Cnt).FindControl("hidbmc_slno"), HtmlInputHidden).Value & "',"
                     billno = billno & "" & CType(RptSampleData.Items(Cnt).FindControl("hidbmc_slno"), HtmlInputHidden).Value & ","
-                    pdcodesub = pdcodesub & "'" & CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value & "',"
-                    samlesarVal = samlesarVal & "" & CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value & ","
-                    SamletypearVal = SamletypearVal & "" & CType(RptSampleData.Items(Cnt).FindControl("hidSampleType"), HtmlInputHidden).Value & ","
+                    sampleNoVal = sampleNoVal & "'" & CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value & "',"
+                    sampleNos = sampleNos & "" & CType(RptSampleData.Items(Cnt).FindControl("hidSmcSlno"), HtmlInputHidden).Value & ","
+                    sampleTypes = sampleTypes & "" & CType(RptSampleData.Items(Cnt).FindControl("hidSampleType"), HtmlInputHidden).Value & ","
 
 
 
                 End If
-                smcslnohidVal = smcslnohid
-                smcslno = smcslnoval
+                previousSampleNo = rowSampleNo
             End If
         Next
-        i = 0
         billno = billno.TrimEnd(",")
-        pdcodesub = pdcodesub.TrimEnd(",")
-        samlesarVal = samlesarVal.TrimEnd(",")
-        SamletypearVal = SamletypearVal.TrimEnd(",")
+        sampleNoVal = sampleNoVal.TrimEnd(",")
+        sampleNos = sampleNos.TrimEnd(",")
+        sampleTypes = sampleTypes.TrimEnd(",")
         hdnbslno.Value = billSlnoVal.TrimEnd(",")
-        hdnsmslno.Value = pdcodesub
+        hdnsmslno.Value = sampleNoVal
         billSlno = billno.Split(",")
-        samlesar = samlesarVal.Split(",")
-        Samletypear = SamletypearVal.Split(",")
+        sampleNoArr = sampleNos.Split(",")
+        sampleTypeArr = sampleTypes.Split(",")
 
 
         If BarCodePopup = "N" Then
-            Debug.Print(samlesarVal)
-            If pdcodesub <> "" Then
-                For counter As Integer = 0 To samlesar.Length - 1
-                    barcodeRows = barcodeRows & "<tr><td><input type='text' id='txtsampleNo_" + i.ToString() + "' value='" + samlesar(counter) + "' style='border: none;width: 80%;' /> </td><td><input type='text' id='txtprintqty_" + i.ToString() + "'style='width: 25%;' value='1' /></td><td><input type='hidden' id='hidbillno_" + i.ToString() + "'style='width: 25%;' value='" + billSlno(counter) + "' /></td><td><input type='hidden' id='hidSampleType_" + i.ToString() + "' value='" + Samletypear(counter) + "' /></td></tr>"
-                    i = i + 1
+            Debug.Print(sampleNos)
+            If sampleNoVal <> "" Then
+                For counter As Integer = 0 To sampleNoArr.Length - 1
+                    barcodeRows = barcodeRows & "<tr><td><input type='text' id='txtsampleNo_" + counter.ToString() + "' value='" + sampleNoArr(counter) + "' style='border: none;width: 80%;' /> </td><td><input type='text' id='txtprintqty_" + counter.ToString() + "'style='width: 25%;' value='1' /></td><td><input type='hidden' id='hidbillno_" + counter.ToString() + "'style='width: 25%;' value='" + billSlno(counter) + "' /></td><td><input type='hidden' id='hidSampleType_" + counter.ToString() + "' value='" + sampleTypeArr(counter) + "' /></td></tr>"
 
                 Next
                 tbdybarcode.InnerHtml = barcodeRows
@@ -1246,19 +1239,19 @@ Partial Class LabResult_SampleReceiptReject
     End Function
     Protected Sub btnDosClick_ServerClick(sender As Object, e As EventArgs) Handles btnDosClick.ServerClick
         Dim billno As String = ""
-        Dim billnovalssub As String = ""
+        Dim subPdCodeVal As String = ""
         Dim Lstdtlarr As New List(Of String)
         Dim ArrList As New List(Of String)
         Dim SampleList As New List(Of DOSPrintDetlDto)
         Dim Absbillno As String
-        Dim postvalues() As Char = {","c}
+        Dim comma() As Char = {","c}
         Lstdtlarr.Clear()
         If hdndosdetail.Value = "N" Then
 
             For cnt As Integer = 0 To RptSampleData.Items.Count - 1
                 If CType(RptSampleData.Items(cnt).FindControl("chkItems"), HtmlInputCheckBox).Checked = True Then
                     Lstdtlarr.Add(CType(RptSampleData.Items(cnt).FindControl("hidbmc_slno"), HtmlInputHidden).Value)
-                    billnovalssub = billnovalssub & "'" & CType(RptSampleData.Items(cnt).FindControl("hidsubpdcode"), HtmlInputHidden).Value & "',"
+                    subPdCodeVal = subPdCodeVal & "'" & CType(RptSampleData.Items(cnt).FindControl("hidsubpdcode"), HtmlInputHidden).Value & "',"
                 End If
             Next
 
@@ -1269,10 +1262,10 @@ Partial Class LabResult_SampleReceiptReject
 
             Next
 
-            billno = billno.TrimEnd(postvalues)
+            billno = billno.TrimEnd(comma)
 
-            hdnbslno.Value = billno.TrimEnd(postvalues)
-            hdnpdcodesub.Value = billnovalssub.TrimEnd(postvalues)
+            hdnbslno.Value = billno.TrimEnd(comma)
+            hdnpdcodesub.Value = subPdCodeVal.TrimEnd(comma)
             _genFun.RunScript(Me, "PrintPreviewDosMode();", True)
         Else
             For cnt As Integer = 0 To RptSampleData.Items.Count - 1
@@ -1297,7 +1290,7 @@ Partial Class LabResult_SampleReceiptReject
                     billno = billno & "'" & val & "',"
 
                 Next
-                hdnbslno.Value = billno.TrimEnd(postvalues)
+                hdnbslno.Value = billno.TrimEnd(comma)
                 _genFun.RunScript(Me, "PrintPreviewDosMode();", True)
             Else
                 _genFun.RunScript(Me, "ShowError('Error','Error on DOS print');", True)
