@@ -444,10 +444,10 @@ Partial Class LabResult_SampleReceiptReject
             Dim ilList As New List(Of SampleCollectionDto)
             If SampleAcceptAuthrizeReqd = "Y" Then
 
-                Dim ccList = (From cc In Data Where cc.ContainsKey("UserName") Select cc("UserName")).Distinct.ToList
-                If ccList(0) <> "" Then
+                Dim userNames = (From cc In Data Where cc.ContainsKey("UserName") Select cc("UserName")).Distinct.ToList
+                If userNames(0) <> "" Then
 
-                    UName = ccList(0)
+                    UName = userNames(0)
 
                     Pword = (From cc In Data Where cc.ContainsKey("Password") Select cc("Password")).Distinct.ElementAtOrDefault(0)
                     Try
@@ -535,10 +535,10 @@ Partial Class LabResult_SampleReceiptReject
             Dim SampleAcceptAuthrizeReqd As String = _BLLSampleCollection.GetSampleAcceptAutorization(HttpContext.Current.Session("HoCode").ToString())
 
             If SampleAcceptAuthrizeReqd = "Y" Then
-                Dim ccList = (From cc In Data Where cc.ContainsKey("UserName") Select cc("UserName")).Distinct.ToList
-                If ccList(0) <> "" Then
+                Dim userNames = (From cc In Data Where cc.ContainsKey("UserName") Select cc("UserName")).Distinct.ToList
+                If userNames(0) <> "" Then
 
-                    UName = ccList(0)
+                    UName = userNames(0)
                     Pword = (From cc In Data Where cc.ContainsKey("Password") Select cc("Password")).Distinct.ElementAtOrDefault(0)
                     Try
                         UserCode = UserPBLL.ValidateUser(UName, Pword, True)
